@@ -240,6 +240,7 @@ Partial Public Class FormMain
         '
         'Timer1
         '
+        Me.Timer1.Enabled = True
         Me.Timer1.Interval = 1000
         '
         'FormMain

@@ -331,6 +331,7 @@ Partial Public Class FormMain
 
     '   タイマーのインターバルイベント
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        RedrawStatusBar()
     End Sub
 
 
