@@ -1,8 +1,3 @@
-Imports System.Collections.Generic
-Imports System.IO
-Imports System.Linq
-Imports System.Reflection
-
 ''' <summary>
 ''' Answers, as a user would, the modal dialogs that a job opens, one answer each in turn; a dialog
 ''' left without an answer is closed. Shown keeps each dialog's caption and, for a message box,

@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Linq
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class JobTests
@@ -96,8 +93,8 @@ Public Class JobTests
         Dim list = Path.Combine(dir, "list.txt")
         Dim out = Path.Combine(dir, "out.csv")
         File.WriteAllLines(list, {Dialogs.Workbook("a.xlsx"), Dialogs.Workbook("b.xlsx"), Dialogs.Workbook("c.xls")})
-        For Each c In {({"1", "x"}, {"1,2,3", "x,2.5,3", "100,200,300"}), ({"2", "y"}, {"1,4,7", "x,10,20", "100,400,"})}
-            Dim f = Dialogs.OpenProject(dir, list, out, "3", "Sheet1", "2", "2", c.Item1(0))
+        For Each c In {("1", {"1,2,3", "x,2.5,3", "100,200,300"}), ("2", {"1,4,7", "x,10,20", "100,400,"})}
+            Dim f = Dialogs.OpenProject(dir, list, out, "3", "Sheet1", "2", "2", c.Item1)
             Dim shown = Dialogs.Run(Sub() Dialogs.ClickToolBar(f, 5))
             Assert.Equal({"メッセージ:集約は終了しました。"}, shown)
             Assert.Equal(c.Item2, File.ReadAllLines(out))

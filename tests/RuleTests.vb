@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Linq
-
 Public Class RuleTests
     <Fact> Public Sub CsvHelpersDoAsTheirCommentsSay()
         Dim split = Function(s As String) GetParmListFromTextData(s).Cast(Of String).ToArray()

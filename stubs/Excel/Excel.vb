@@ -4,10 +4,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Collections.Generic
-Imports System.IO
-Imports ExcelDataReader
-
 ''' <summary>
 ''' Found before Microsoft.VisualBasic's GetObject, which needs COM: opens the workbook at PathName.
 ''' </summary>
