@@ -219,7 +219,16 @@ Partial Public Class FormMain
         '   入力ファイルのオープン
         FileOpen(1, g_filelist, OpenMode.Input)
         '   出力ファイルのオープン
-        FileOpen(2, g_outFile, OpenMode.Output)
+        Try
+            FileOpen(2, g_outFile, OpenMode.Output)
+        Catch ex As Exception
+            MessageBox.Show("出力ファイルを開けませんでした。処理は中断します。" & vbCrLf & ex.Message, _
+                "ファイルオープンエラー", _
+                MessageBoxButtons.OK, _
+                MessageBoxIcon.Error)
+            FileClose(1)
+            Exit Sub
+        End Try
 
         '   項目数の取得
         j = Val(g_itemNo)
@@ -274,7 +283,7 @@ Partial Public Class FormMain
 
                 Try
                     '   データ値の読み込み
-                    a2d = a2d & wb.Application.Sheets(readSheet).Cells(readRow, readCol).value
+                    a2d = a2d & PackData(wb.Application.Sheets(readSheet).Cells(readRow, readCol).value)
                 Catch ex As Exception
                     MessageBox.Show("シートの探索に失敗しました。シート名をチェックしてください。処理は中断します。" & vbCrLf & ex.Message, _
                         "オブジェクト作成エラー", _
@@ -282,9 +291,15 @@ Partial Public Class FormMain
                         MessageBoxIcon.Error)
                     FileClose(1)
                     FileClose(2)
-                    ' Alerts are turned off so that Quit closes Excel without asking to save.
-                    wb.Application.DisplayAlerts = False
-                    wb.Application.Quit()
+                    ' Only this workbook is closed, unsaved; Excel quits only when no other workbook
+                    ' is open in it, with alerts off so that it does not ask to save.
+                    With wb.Application
+                        wb.Close(False)
+                        If .Workbooks.Count = 0 Then
+                            .DisplayAlerts = False
+                            .Quit()
+                        End If
+                    End With
                     wb = Nothing
                     Exit Sub
                 End Try
@@ -299,8 +314,14 @@ Partial Public Class FormMain
             PrintLine(2, a2d)
 
             '   Excelオブジェクトの破棄
-            wb.Application.DisplayAlerts = False '保存確認を表示しない
-            wb.Application.Quit()
+            '   このブックだけを保存せずに閉じ、他のブックが開いていなければExcelを終了
+            With wb.Application
+                wb.Close(False)
+                If .Workbooks.Count = 0 Then
+                    .DisplayAlerts = False '保存確認を表示しない
+                    .Quit()
+                End If
+            End With
             wb = Nothing
 
         Loop

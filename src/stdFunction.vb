@@ -78,7 +78,7 @@ Module stdFunction
     Public Function myQtrim(ByVal s) As String
         Dim slen As Integer
         slen = Len(s)
-        If Mid(s, 1, 1) = """" And Mid(s, slen, 1) = """" Then
+        If slen > 1 And Mid(s, 1, 1) = """" And Mid(s, slen, 1) = """" Then
             Return Mid(s, 2, slen - 2)
         Else
             Return s
@@ -164,8 +164,8 @@ Module stdFunction
         Return ans
     End Function
     ''' <summary>
-    ''' Doubles each quote, and wraps the value in quotes only when it contains a comma or CRLF. For
-    ''' example, a,b becomes "a,b".
+    ''' Doubles each quote, and wraps the value in quotes only when it contains a comma, a quote or a
+    ''' line break. For example, a,b becomes "a,b".
     ''' </summary>
     Public Function PackData(ByVal sdata As String) As String
         Dim slen, i As Integer, ssdata As String
@@ -177,7 +177,7 @@ Module stdFunction
             End If
             ssdata = ssdata & Mid(sdata, i, 1)
         Next i
-        If InStr(1, ssdata, ",") > 0 Or InStr(1, ssdata, vbCrLf) > 0 Then
+        If InStr(1, ssdata, ",") > 0 Or InStr(1, ssdata, """") > 0 Or InStr(1, ssdata, vbLf) > 0 Then
             ssdata = """" & ssdata & """"
         End If
         Return ssdata

@@ -93,13 +93,18 @@ Public Class JobTests
         Dim list = Path.Combine(dir, "list.txt")
         Dim out = Path.Combine(dir, "out.csv")
         File.WriteAllLines(list, {Dialogs.Workbook("a.xlsx"), Dialogs.Workbook("b.xlsx"), Dialogs.Workbook("c.xls")})
-        For Each c In {("1", {"1,2,3", "x,2.5,3", "100,200,300"}), ("2", {"1,4,7", "x,10,20", "100,400,"})}
+        ' A workbook that the user has open in Excel stays open.
+        File.Copy(Dialogs.Workbook("a.xlsx"), Path.Combine(dir, "mine.xlsx"))
+        Dim mine As Excel.Workbook = GetObject(Path.Combine(dir, "mine.xlsx"))
+        For Each c In {("1", {"1,2,3", """x, """"y"""""",2.5,3", "100,200,300"}), ("2", {"1,4,7", """x, """"y"""""",10,20", "100,400,"})}
             Dim f = Dialogs.OpenProject(dir, list, out, "3", "Sheet1", "2", "2", c.Item1)
             Dim shown = Dialogs.Run(Sub() Dialogs.ClickToolBar(f, 5))
             Assert.Equal({"メッセージ:集約は終了しました。"}, shown)
             Assert.Equal(c.Item2, File.ReadAllLines(out))
             f.Close()
         Next
+        Assert.Equal({mine}, mine.Application.Workbooks)
+        mine.Application.Quit()
     End Sub
 
     <Fact> Public Sub GatherStopsWithItsMessage()
@@ -109,6 +114,8 @@ Public Class JobTests
         File.WriteAllLines(list, {Dialogs.Workbook("a.xlsx"), Dialogs.Workbook("b.xlsx")})
         Dim missing = Path.Combine(dir, "missing.txt")
         File.WriteAllLines(missing, {Dialogs.Workbook("a.xlsx"), Dialogs.Workbook("none.xlsx")})
+        File.Copy(Dialogs.Workbook("a.xlsx"), Path.Combine(dir, "mine.xlsx"))
+        Dim mine As Excel.Workbook = GetObject(Path.Combine(dir, "mine.xlsx"))
         For Each c In {({"", out, "3", "Sheet1", "2", "2", "1"}, "確認:集約する対象のファイルが指定されていません。"),
                        ({out & ".none", out, "3", "Sheet1", "2", "2", "1"}, "確認:集約する対象のファイルがありません。"),
                        ({list, out, "3", "", "2", "2", "1"}, "確認:対象のシート名が指定されていません。"),
@@ -116,6 +123,7 @@ Public Class JobTests
                        ({list, out, "3", "Sheet1", "x", "2", "1"}, "確認:転記開始位置の列が指定されていません。"),
                        ({list, out, "", "Sheet1", "2", "2", "1"}, "確認:転記項目数が指定されていません。"),
                        ({list, "", "3", "Sheet1", "2", "2", "1"}, "確認:出力ファイルが指定されていません。"),
+                       ({list, Path.Combine(dir, "none", "out.csv"), "3", "Sheet1", "2", "2", "1"}, "ファイルオープンエラー:出力ファイルを開けませんでした。"),
                        ({missing, out, "3", "Sheet1", "2", "2", "1"}, "オブジェクト作成エラー:Excelオブジェクトの作成に失敗しました。"),
                        ({list, out, "3", "Sheet2", "2", "2", "1"}, "オブジェクト作成エラー:シートの探索に失敗しました。")}
             Dim f = Dialogs.OpenProject(dir, c.Item1)
@@ -125,6 +133,8 @@ Public Class JobTests
         Next
         ' A stop keeps the lines written before it.
         Assert.Equal({"99,,"}, File.ReadAllLines(out))
+        Assert.Equal({mine}, mine.Application.Workbooks)
+        mine.Application.Quit()
     End Sub
 
     <Fact> Public Sub VersionShowsNameAndAssemblyVersion()

@@ -6,8 +6,8 @@ Public Class RuleTests
         Assert.Equal({"", "a""""b", "c "}, split(",""a""""b"",  c "))
         Assert.Equal({"a", "b"}, split("a,b,"))
         Assert.Equal("""a,b""", PackData("a,b"))
-        Assert.Equal("a""""b", PackData("a""b"))
-        Assert.Equal("""a" & vbCrLf & "b""", PackData("a" & vbCrLf & "b"))
+        Assert.Equal("""a""""b""", PackData("a""b"))
+        Assert.Equal("""a" & vbLf & "b""", PackData("a" & vbLf & "b"))
     End Sub
 
     <Fact> Public Sub SeparateFromFullPathSplitsAtLastDotThenBackslash()
