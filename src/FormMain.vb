@@ -156,7 +156,7 @@ Partial Public Class FormMain
 
     Private Sub DoGather()
         Dim i As Integer
-        Dim j As Integer
+        Dim itemNo As Integer
 
         If g_filelist = "" Then
             MessageBox.Show("集約する対象のファイルが指定されていません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -198,10 +198,10 @@ Partial Public Class FormMain
         Dim colDirection As Integer
         Dim wb As Excel.Workbook
         Dim buf As String
-        Dim a2d As String
-        Dim d1 As String
-        Dim d2 As String
-        Dim d3 As String
+        Dim outLine As String
+        Dim dirname As String
+        Dim fname As String
+        Dim extname As String
 
         '   転記設定の保存
         readSheet = g_readSheet
@@ -231,16 +231,14 @@ Partial Public Class FormMain
         End Try
 
         '   項目数の取得
-        j = Val(g_itemNo)
+        itemNo = Val(g_itemNo)
 
         '   各ファイルのオープン
         Do While Not EOF(1)
             buf = LineInput(1)
 
-            a2d = buf
-
             '   ファイル名とパスの分離
-            SeparateFromFullPath(a2d, d1, d2, d3)
+            SeparateFromFullPath(buf, dirname, fname, extname)
 
             '   表示
             StatusBar1.Panels(0).Text = buf
@@ -253,7 +251,7 @@ Partial Public Class FormMain
                 wb.Application.Visible = True
                 ' The window is looked up by the name and extension returned from
                 ' SeparateFromFullPath.
-                wb.Application.Windows(d2 & "." & d3).Visible = True
+                wb.Application.Windows(fname & "." & extname).Visible = True
             Catch ex As Exception
                 MessageBox.Show("Excelオブジェクトの作成に失敗しました。環境をチェックしてください。処理は中断します。" & vbCrLf & ex.Message, _
                     "オブジェクト作成エラー", _
@@ -271,19 +269,19 @@ Partial Public Class FormMain
             readRow = Val(g_readRow)
 
             '   データ値の読み込み
-            a2d = ""
+            outLine = ""
             ' A negative item count also passes the check above; the loop then runs no times and
             ' an empty line is written.
-            For i = 1 To j
+            For i = 1 To itemNo
                 '   区切り文字の挿入
                 If i = 1 Then
                 Else
-                    a2d = a2d & ","
+                    outLine = outLine & ","
                 End If
 
                 Try
                     '   データ値の読み込み
-                    a2d = a2d & PackData(wb.Application.Sheets(readSheet).Cells(readRow, readCol).value)
+                    outLine = outLine & PackData(wb.Application.Sheets(readSheet).Cells(readRow, readCol).value)
                 Catch ex As Exception
                     MessageBox.Show("シートの探索に失敗しました。シート名をチェックしてください。処理は中断します。" & vbCrLf & ex.Message, _
                         "オブジェクト作成エラー", _
@@ -311,7 +309,7 @@ Partial Public Class FormMain
             Next
 
             '   データ値を出力ファイルに書き込み
-            PrintLine(2, a2d)
+            PrintLine(2, outLine)
 
             '   Excelオブジェクトの破棄
             '   このブックだけを保存せずに閉じ、他のブックが開いていなければExcelを終了
