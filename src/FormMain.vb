@@ -81,7 +81,6 @@ Partial Public Class FormMain
             ' Dir$ returns an empty string when the list file is missing, so the list view keeps
             ' its previous items.
             If Dir$(g_filelist, FileAttribute.Normal) <> "" Then
-                Dim tItem As ListViewItem
                 Dim buf As String
                 ListView1.Items.Clear()
                 ' File number 1 is also used by DoGather, so it must be closed again before a
@@ -89,7 +88,7 @@ Partial Public Class FormMain
                 FileOpen(1, g_filelist, OpenMode.Input)
                 Do While Not EOF(1)
                     buf = LineInput(1)
-                    tItem = ListView1.Items.Add(buf)
+                    ListView1.Items.Add(buf)
                 Loop
                 FileClose(1)
                 ListView1.Refresh()
@@ -107,9 +106,9 @@ Partial Public Class FormMain
 
     End Function
     Private Sub SetGatherInfo()
-        Dim k As New FormCondition
+        Dim conditionForm As New FormCondition
 
-        With k
+        With conditionForm
             .m_filelist = g_filelist
             .m_readSheet = g_readSheet
             .m_readRow = g_readRow
@@ -135,13 +134,12 @@ Partial Public Class FormMain
                 '   表示
                 If g_filelist <> "" Then
                     If Dir$(g_filelist, FileAttribute.Normal) <> "" Then
-                        Dim tItem As ListViewItem
                         Dim buf As String
                         ListView1.Items.Clear()
                         FileOpen(1, g_filelist, OpenMode.Input)
                         Do While Not EOF(1)
                             buf = LineInput(1)
-                            tItem = ListView1.Items.Add(buf)
+                            ListView1.Items.Add(buf)
                         Loop
                         FileClose(1)
                         ListView1.Refresh()
