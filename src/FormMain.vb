@@ -170,17 +170,17 @@ Partial Public Class FormMain
             MessageBox.Show("対象のシート名が指定されていません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        ' Val gives 0 for blank or non-numeric text, so each of these checks rejects such values
-        ' as well as an actual 0.
-        If Val(g_readRow) = 0 Then
+        ' The settings are read through Val, which gives 0 for blank or non-numeric text, so each of
+        ' these checks rejects such values as well as an actual 0.
+        If g_readRow = 0 Then
             MessageBox.Show("転記開始位置の行が指定されていません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        If Val(g_readCol) = 0 Then
+        If g_readCol = 0 Then
             MessageBox.Show("転記開始位置の列が指定されていません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        If Val(g_itemNo) = 0 Then
+        If g_itemNo = 0 Then
             MessageBox.Show("転記項目数が指定されていません。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -203,10 +203,10 @@ Partial Public Class FormMain
 
         '   転記設定の保存
         readSheet = g_readSheet
-        readRow = Val(g_readRow)
-        readCol = Val(g_readCol)
+        readRow = g_readRow
+        readCol = g_readCol
         '   行列の加算方向
-        If Val(g_readDirection) = 1 Then
+        If g_readDirection = 1 Then
             rowDirection = 0
             colDirection = 1
         Else
@@ -229,7 +229,7 @@ Partial Public Class FormMain
         End Try
 
         '   項目数の取得
-        itemNo = Val(g_itemNo)
+        itemNo = g_itemNo
 
         '   各ファイルのオープン
         Do While Not EOF(1)
@@ -263,8 +263,8 @@ Partial Public Class FormMain
             End Try
 
             '   該当ファイルに初期位置を設定
-            readCol = Val(g_readCol)
-            readRow = Val(g_readRow)
+            readCol = g_readCol
+            readRow = g_readRow
 
             '   データ値の読み込み
             outLine = ""
