@@ -9,7 +9,7 @@ Module stdFunction
     ''' </summary>
     Public Sub SeparateFromFullPath(ByVal fullpath As String, ByRef dirname As String, ByRef fname As String, ByRef extname As String)
         Dim i As Integer
-        Dim vDot As Integer, vLBS As Integer
+        Dim vDot As Integer, vBackslash As Integer
         Dim slen As Integer = Len(fullpath)
         dirname = ""
         fname = ""
@@ -29,16 +29,16 @@ Module stdFunction
             slen = vDot - 1
             fullpath = Mid(fullpath, 1, slen)
         End If
-        vLBS = 0
+        vBackslash = 0
         For i = slen To 1 Step -1
             If Mid(fullpath, i, 1) = "\" Then
-                vLBS = i
+                vBackslash = i
                 Exit For
             End If
         Next i
         ' With no backslash, a drive prefix such as "C:" becomes dirname and the rest becomes the
         ' file name.
-        If vLBS = 0 Then
+        If vBackslash = 0 Then
             If slen > 2 Then
                 If Mid(fullpath, 2, 1) = ":" Then
                     dirname = Mid(fullpath, 1, 2)
@@ -60,15 +60,15 @@ Module stdFunction
                 fname = fullpath
             End If
         Else
-            If vLBS <> slen Then
-                fname = Mid(fullpath, vLBS + 1, slen - vLBS)
+            If vBackslash <> slen Then
+                fname = Mid(fullpath, vBackslash + 1, slen - vBackslash)
             Else
                 fname = ""
             End If
-            If vLBS = 1 Then
+            If vBackslash = 1 Then
                 dirname = ""
             Else
-                dirname = Mid(fullpath, 1, vLBS - 1)
+                dirname = Mid(fullpath, 1, vBackslash - 1)
             End If
         End If
     End Sub
@@ -111,19 +111,17 @@ Module stdFunction
     ''' adds no empty item.
     ''' </summary>
     Public Function GetParmListFromTextData(ByVal buf As String) As Collection
-        Dim fdx, ldx, i As Integer
+        Dim ldx, i As Integer
         Dim sitem As String
-        Dim ff As Boolean
+        Dim inQuotes As Boolean
         Dim ans As New Collection
         Dim flen As Integer = Len(buf)
         ldx = 0
-        fdx = 0
-        ff = False
-        ' ldx is the position of the last splitting comma (0 before the first), and ff is True
-        ' inside quotes.
+        inQuotes = False
+        ' ldx is the position of the last splitting comma (0 before the first).
         For i = 1 To flen
             If Mid(buf, i, 1) = "," Then
-                If ff = True Then
+                If inQuotes = True Then
                 Else
                     ldx = ldx + 1
                     If ldx = i Then
@@ -135,7 +133,7 @@ Module stdFunction
                     ldx = i
                 End If
             ElseIf Mid(buf, i, 1) = """" Then
-                If ff = True Then
+                If inQuotes = True Then
                     If i = flen Then
                         sitem = Mid(buf, ldx + 1, i - ldx)
                         ans.Add(myTrim(sitem))
@@ -147,11 +145,11 @@ Module stdFunction
                         If Mid(buf, i + 1, 1) = """" Then
                             i = i + 1
                         Else
-                            ff = False
+                            inQuotes = False
                         End If
                     End If
                 Else
-                    ff = True
+                    inQuotes = True
                 End If
             Else
             End If
