@@ -20,7 +20,7 @@ Partial Public Class FormMain
 
     Private Function OpenNewProject() As Boolean
         Dim filename As String
-        Const filter As String = "gather.info"
+        Const filter As String = g_myfilename
 
         '   ファイル保存ダイアログボックス描画
         SaveFileDialog1.FileName = filter
@@ -55,7 +55,7 @@ Partial Public Class FormMain
     End Function
     Private Function OpenProject() As Boolean
         Dim filename As String
-        Const filter As String = "gather.info"
+        Const filter As String = g_myfilename
 
         '   ファイル読み込みダイアログボックス描画
         OpenFileDialog1.FileName = filter
